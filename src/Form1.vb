@@ -1,0 +1,70 @@
+Imports System.IO
+Imports System.Security
+Public Class Form1
+    Dim ver, ver2, olk As String
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ver = GetOLVersion(ver2)
+        tb_Version.Text = ver
+        ' The registry key needs the major version, so the path lookup is skipped without it.
+        If ver2 <> "" Then
+            olk = GetOLKPath()
+            tb_Path.Text = olk
+        End If
+    End Sub
+    Private Function GetOLVersion(ByRef v2 As String) As String
+        GetOLVersion = ""
+        v2 = ""
+        ' Any failure, such as no client installed, returns "N/A" and leaves v2 empty.
+        On Error GoTo l0
+        With CreateObject("Outlook.Application")
+            GetOLVersion = .Version
+            Dim i As Integer = InStr(.version, ".")
+            ' Keeps only the major part as the registry segment, e.g. "16.0.4266.1001" gives
+            ' "16.0".
+            v2 = (.Version.ToString).Substring(0, i - 1) + ".0"
+        End With
+        Return GetOLVersion
+l0:
+        Return "N/A"
+    End Function
+    Private Function GetOLKPath() As String
+        Dim v As String
+        Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\" + ver2 + "\Outlook\Security"
+        v = Microsoft.Win32.Registry.GetValue(key, "OutlookSecureTempFolder", "")
+        Return v
+    End Function
+    Private Sub CleanOLK(s As String)
+        Dim i As Integer = 0
+        Dim j() As String
+        j = System.IO.Directory.GetFiles(s)
+        ' Set after GetFiles, so a missing folder still raises.
+        On Error Resume Next
+        For l = j.GetLowerBound(0) To j.GetUpperBound(0)
+            ' Reset per file so an earlier failure does not count against this one.
+            Err.Clear()
+            ' Clearing read-only lets Kill remove the file.
+            System.IO.File.SetAttributes(j(l), IO.FileAttributes.Normal)
+            Kill(j(l))
+            If Err.Number = 0 Then
+                i += 1
+            End If
+        Next
+        MsgBox(CStr(i) + " Dateien von " + CStr(j.Length) + " gelöscht.")
+    End Sub
+
+    Private Sub btn_Clearcache_Click(sender As Object, e As EventArgs) Handles btn_Clearcache.Click
+        If olk <> "" Then
+            CleanOLK(olk)
+        End If
+    End Sub
+
+    Private Sub tb_Path_TextChanged(sender As Object, e As EventArgs) Handles tb_Path.TextChanged
+        If tb_Path.Text <> "" Then
+            lbl_Count.Text = CStr(System.IO.Directory.GetFiles(tb_Path.Text).Length) + " Datei(en) gefunden"
+        End If
+    End Sub
+
+    Private Sub btn_Open_Click(sender As Object, e As EventArgs) Handles btn_Open.Click
+        Process.Start("explorer.exe", tb_Path.Text)
+    End Sub
+End Class
