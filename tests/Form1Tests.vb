@@ -6,6 +6,7 @@ Public Class Form1Tests
     Const Version As String = "16.0.17928.20114"
     Const Value As String = "OutlookSecureTempFolder"
     Private ReadOnly oldVersion As String = Environment.GetEnvironmentVariable("OUTLOOK_VERSION")
+    Private ReadOnly oldPath As String = Environment.GetEnvironmentVariable("PATH")
     Private ReadOnly saved As New Dictionary(Of String, Object)
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private form As CleanOutlookCache.Form1
@@ -21,6 +22,7 @@ Public Class Form1Tests
     Public Sub Dispose() Implements IDisposable.Dispose
         form?.Dispose()
         Environment.SetEnvironmentVariable("OUTLOOK_VERSION", oldVersion)
+        Environment.SetEnvironmentVariable("PATH", oldPath)
         For Each major In saved.Keys.ToList()
             SetCacheFolder(major, saved(major))
         Next
@@ -92,5 +94,19 @@ Public Class Form1Tests
         Assert.Equal("", f.Controls("tb_Path").Text)
         Assert.Equal(0, ClickClosingDialogs("btn_Clearcache"))
         Assert.Equal(3, Directory.GetFiles(folder).Length)
+    End Sub
+
+    <Fact>
+    Public Sub FolderButton_OpensCacheFolderInExplorer()
+        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs"))
+        Environment.SetEnvironmentVariable("PATH", stubs + Path.PathSeparator + oldPath)
+        SetCacheFolder("16.0", folder)
+        CType(ShowForm(Version).Controls("btn_Open"), Button).PerformClick()
+        Dim log = Path.Combine(stubs, "explorer.log")
+        For i = 1 To 50
+            If File.Exists(log) AndAlso File.ReadAllLines(log).Contains(folder) Then Return
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Contains(folder, File.ReadAllLines(log))
     End Sub
 End Class
