@@ -33,10 +33,10 @@ Public Class Form1Tests
     End Sub
 
     ' Sets or, with Nothing, removes the cache folder value under a major version's key.
-    Private Sub SetCacheFolder(major As String, path As String)
+    Private Sub SetCacheFolder(major As String, cacheFolder As String)
         Using key = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\" + major + "\Outlook\Security")
             If Not saved.ContainsKey(major) Then saved(major) = key.GetValue(Value)
-            If path Is Nothing Then key.DeleteValue(Value, False) Else key.SetValue(Value, path)
+            If cacheFolder Is Nothing Then key.DeleteValue(Value, False) Else key.SetValue(Value, cacheFolder)
         End Using
     End Sub
 
