@@ -36,8 +36,9 @@ l0:
     Private Sub CleanOLK(s As String)
         Dim i As Integer = 0
         Dim j() As String
+        On Error GoTo l0
         j = System.IO.Directory.GetFiles(s)
-        ' Set after GetFiles, so a missing folder still raises.
+        ' Set after GetFiles, so a missing folder goes to l0.
         On Error Resume Next
         For l = j.GetLowerBound(0) To j.GetUpperBound(0)
             ' Reset per file so an earlier failure does not count against this one.
@@ -50,17 +51,21 @@ l0:
             End If
         Next
         MsgBox(CStr(i) + " Dateien von " + CStr(j.Length) + " gelöscht.")
+        Exit Sub
+l0:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub btn_Clearcache_Click(sender As Object, e As EventArgs) Handles btn_Clearcache.Click
         If olk <> "" Then
             CleanOLK(olk)
+            tb_Path_TextChanged(tb_Path, EventArgs.Empty)
         End If
     End Sub
 
     Private Sub tb_Path_TextChanged(sender As Object, e As EventArgs) Handles tb_Path.TextChanged
         If tb_Path.Text <> "" Then
-            lbl_Count.Text = CStr(System.IO.Directory.GetFiles(tb_Path.Text).Length) + " Datei(en) gefunden"
+            lbl_Count.Text = CStr(If(System.IO.Directory.Exists(tb_Path.Text), System.IO.Directory.GetFiles(tb_Path.Text).Length, 0)) + " Datei(en) gefunden"
         End If
     End Sub
 

@@ -69,13 +69,15 @@ Public Class Form1Tests
         Assert.Equal("", f.Controls("tb_Path").Text)
     End Sub
 
-    <Fact>
-    Public Sub Load_ShowsVersionCacheFolderAndFileCount()
-        SetCacheFolder("16.0", folder)
+    ' A cache folder that does not exist yet holds no files.
+    <Theory, InlineData("", "3"), InlineData("missing", "0")>
+    Public Sub Load_ShowsVersionCacheFolderAndFileCount(subfolder As String, count As String)
+        Dim cacheFolder = Path.Combine(folder, subfolder)
+        SetCacheFolder("16.0", cacheFolder)
         Dim f = ShowForm(Version)
         Assert.Equal(Version, f.Controls("tb_Version").Text)
-        Assert.Equal(folder, f.Controls("tb_Path").Text)
-        Assert.Equal("3 Datei(en) gefunden", f.Controls("lbl_Count").Text)
+        Assert.Equal(cacheFolder, f.Controls("tb_Path").Text)
+        Assert.Equal(count + " Datei(en) gefunden", f.Controls("lbl_Count").Text)
     End Sub
 
     <Fact>
