@@ -1,58 +1,58 @@
 Imports System.IO
 Imports System.Security
 Public Class Form1
-    Dim ver, ver2, olk As String
+    Dim ver, majorVersion, olk As String
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ver = GetOLVersion(ver2)
+        ver = GetOLVersion(majorVersion)
         tb_Version.Text = ver
         ' The registry key needs the major version, so the path lookup is skipped without it.
-        If ver2 <> "" Then
+        If majorVersion <> "" Then
             olk = GetOLKPath()
             tb_Path.Text = olk
         End If
     End Sub
-    Private Function GetOLVersion(ByRef v2 As String) As String
+    Private Function GetOLVersion(ByRef majorVersion As String) As String
         GetOLVersion = ""
-        v2 = ""
-        ' Any failure, such as no client installed, returns "N/A" and leaves v2 empty.
-        On Error GoTo l0
+        majorVersion = ""
+        ' Any failure, such as no client installed, returns "N/A" and leaves majorVersion empty.
+        On Error GoTo Failed
         With CreateObject("Outlook.Application")
             GetOLVersion = .Version
             Dim i As Integer = InStr(.version, ".")
             ' Keeps only the major part as the registry segment, e.g. "16.0.4266.1001" gives
             ' "16.0".
-            v2 = (.Version.ToString).Substring(0, i - 1) + ".0"
+            majorVersion = (.Version.ToString).Substring(0, i - 1) + ".0"
         End With
         Return GetOLVersion
-l0:
+Failed:
         Return "N/A"
     End Function
     Private Function GetOLKPath() As String
         Dim v As String
-        Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\" + ver2 + "\Outlook\Security"
+        Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\" + majorVersion + "\Outlook\Security"
         v = Microsoft.Win32.Registry.GetValue(key, "OutlookSecureTempFolder", "")
         Return v
     End Function
-    Private Sub CleanOLK(s As String)
-        Dim i As Integer = 0
-        Dim j() As String
-        On Error GoTo l0
-        j = System.IO.Directory.GetFiles(s)
-        ' Set after GetFiles, so a missing folder goes to l0.
+    Private Sub CleanOLK(folder As String)
+        Dim deleted As Integer = 0
+        Dim files() As String
+        On Error GoTo Failed
+        files = System.IO.Directory.GetFiles(folder)
+        ' Set after GetFiles, so a missing folder goes to Failed.
         On Error Resume Next
-        For l = j.GetLowerBound(0) To j.GetUpperBound(0)
+        For l = files.GetLowerBound(0) To files.GetUpperBound(0)
             ' Reset per file so an earlier failure does not count against this one.
             Err.Clear()
             ' Clearing read-only lets Kill remove the file.
-            System.IO.File.SetAttributes(j(l), IO.FileAttributes.Normal)
-            Kill(j(l))
+            System.IO.File.SetAttributes(files(l), IO.FileAttributes.Normal)
+            Kill(files(l))
             If Err.Number = 0 Then
-                i += 1
+                deleted += 1
             End If
         Next
-        MsgBox(CStr(i) + " Dateien von " + CStr(j.Length) + " gelöscht.")
+        MsgBox(CStr(deleted) + " Dateien von " + CStr(files.Length) + " gelöscht.")
         Exit Sub
-l0:
+Failed:
         MsgBox(Err.Description)
     End Sub
 
