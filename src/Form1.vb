@@ -21,17 +21,15 @@ Public Class Form1
             Dim i As Integer = InStr(.version, ".")
             ' Keeps only the major part as the registry segment, e.g. "16.0.4266.1001" gives
             ' "16.0".
-            majorVersion = (.Version.ToString).Substring(0, i - 1) + ".0"
+            majorVersion = .Version.Substring(0, i - 1) + ".0"
         End With
         Return GetOLVersion
 Failed:
         Return "N/A"
     End Function
     Private Function GetOLKPath() As String
-        Dim v As String
         Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\" + majorVersion + "\Outlook\Security"
-        v = Microsoft.Win32.Registry.GetValue(key, "OutlookSecureTempFolder", "")
-        Return v
+        Return Microsoft.Win32.Registry.GetValue(key, "OutlookSecureTempFolder", "")
     End Function
     Private Sub CleanOLK(folder As String)
         Dim deleted As Integer = 0
